@@ -10,7 +10,7 @@ Namespace CAD
 
         Public ID As Integer
         Public Transform As Matrix4x4F = Matrix4x4F.Identity
-        Public Points As List(Of Point3F)
+        Friend Points As List(Of Point3F)
 
         Protected Sub New(ByVal points As IEnumerable(Of Point3F))
             lastID += 1
