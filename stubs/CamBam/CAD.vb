@@ -37,11 +37,7 @@ Namespace CAD
         End Sub
 
         Public Function GetCentroid() As Point3F
-            Dim c As New Point3F(0, 0, 0)
-            For Each p In Points
-                c = New Point3F(c.X + p.X / Points.Count, c.Y + p.Y / Points.Count, c.Z + p.Z / Points.Count)
-            Next
-            Return c
+            Return New Point3F(Points.Average(Function(p) p.X), Points.Average(Function(p) p.Y), Points.Average(Function(p) p.Z))
         End Function
 
         ''' <summary>The bounding box of the points.</summary>
