@@ -106,7 +106,7 @@ Namespace UI
         ''' <summary>Keeps a copy of the entity's points.</summary>
         Public Sub Add(ByVal entity As Entity)
             Dim kept = New List(Of Geom.Point3F)(entity.Points)
-            undoPoints.Peek().Add(Sub() entity.Points = New List(Of Geom.Point3F)(kept))
+            undoPoints.Peek().Add(Sub() entity.Points = kept)
         End Sub
 
         ''' <summary>Keeps which entities the collection holds.</summary>
