@@ -905,9 +905,10 @@ Public Class MainWin
         ByVal e As EventArgs) Handles Button_align.Click
 
         Dim c As AlignUI = New AlignUI()
-        ' The align dialog is made owned by the main window before it is shown modally.
+        ' The align dialog is made owned by the main window before it is shown modally, and disposed once closed.
         CamBam.ThisApplication.TopWindow.AddOwnedForm(c)
         c.ShowDialog()
+        c.Dispose()
     End Sub
 
     Private Sub Button_scale_Click( _

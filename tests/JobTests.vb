@@ -308,14 +308,15 @@ Public Class JobTests
 
     <Fact>
     Public Sub Align_OpensTheHostsAlignDialogModalAndOwnedByTheHostWindow()
-        Dim shown As Form = Nothing
+        Dim shown As Form = Nothing, owner As Form = Nothing
         OnDialog(Sub(dialog)
                      shown = dialog
+                     owner = dialog.Owner
                      dialog.Close()
                  End Sub)
         Click("Button_align")
         Assert.IsType(Of AlignUI)(shown)
-        Assert.Same(ThisApplication.TopWindow, shown.Owner)
+        Assert.Same(ThisApplication.TopWindow, owner)
     End Sub
 
     <Fact>
