@@ -72,7 +72,7 @@ Partial Class MainWin
         Me.Button_180 = New System.Windows.Forms.Button()
         Me.Button_45 = New System.Windows.Forms.Button()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.TextBox_steep_rotate = New System.Windows.Forms.TextBox()
+        Me.TextBox_step_rotate = New System.Windows.Forms.TextBox()
         Me.Button_rot_plusZ = New System.Windows.Forms.Button()
         Me.Button_rot_moinsZ = New System.Windows.Forms.Button()
         Me.Button_rot_plusY = New System.Windows.Forms.Button()
@@ -399,7 +399,7 @@ Partial Class MainWin
         Me.GroupBox3.Controls.Add(Me.Button_180)
         Me.GroupBox3.Controls.Add(Me.Button_45)
         Me.GroupBox3.Controls.Add(Me.Label8)
-        Me.GroupBox3.Controls.Add(Me.TextBox_steep_rotate)
+        Me.GroupBox3.Controls.Add(Me.TextBox_step_rotate)
         Me.GroupBox3.Controls.Add(Me.Button_rot_plusZ)
         Me.GroupBox3.Controls.Add(Me.Button_rot_moinsZ)
         Me.GroupBox3.Controls.Add(Me.Button_rot_plusY)
@@ -458,12 +458,12 @@ Partial Class MainWin
         Me.Label8.Name = "Label8"
         Me.Label8.Tag = "t"
         '
-        'TextBox_steep_rotate
+        'TextBox_step_rotate
         '
-        Me.TextBox_steep_rotate.AcceptsTab = True
-        resources.ApplyResources(Me.TextBox_steep_rotate, "TextBox_steep_rotate")
-        Me.TextBox_steep_rotate.Name = "TextBox_steep_rotate"
-        Me.TextBox_steep_rotate.TabStop = False
+        Me.TextBox_step_rotate.AcceptsTab = True
+        resources.ApplyResources(Me.TextBox_step_rotate, "TextBox_step_rotate")
+        Me.TextBox_step_rotate.Name = "TextBox_step_rotate"
+        Me.TextBox_step_rotate.TabStop = False
         '
         'Button_rot_plusZ
         '
@@ -609,7 +609,7 @@ Partial Class MainWin
     Friend WithEvents Button_rot_moinsX As System.Windows.Forms.Button
     Friend WithEvents Button_rot_plusX As System.Windows.Forms.Button
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents TextBox_steep_rotate As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_step_rotate As System.Windows.Forms.TextBox
     Friend WithEvents Button_rot_plusZ As System.Windows.Forms.Button
     Friend WithEvents Button_rot_moinsZ As System.Windows.Forms.Button
     Friend WithEvents Button_rot_plusY As System.Windows.Forms.Button

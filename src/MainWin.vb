@@ -54,7 +54,7 @@ Public Class MainWin
         ' Settings are stored only on Windows. On other systems the designer defaults remain.
         If MyPlugin.WinOS Then
             TextBox_step.Text = GetSetting("CBplug_NumMove", "datas", "step_move", "1")
-            TextBox_steep_rotate.Text = GetSetting("CBplug_NumMove", "datas", "step_rotate", "5")
+            TextBox_step_rotate.Text = GetSetting("CBplug_NumMove", "datas", "step_rotate", "5")
 
             ' coord Rotate Centre
             TextBox_x_center.Text = GetSetting("CBplug_NumMove", "datas", "center_x", "")
@@ -473,16 +473,16 @@ Public Class MainWin
 
         ' Exactly one radio is expected to be checked. With none checked, nothing rotates.
         If RadioButton_ori.Checked Then
-            RotateXYZ(Val(TextBox_steep_rotate.Text), 0, 0, 0)
+            RotateXYZ(Val(TextBox_step_rotate.Text), 0, 0, 0)
         End If
         If RadioButton_select.Checked Then
-            RotateXYZ(Val(TextBox_steep_rotate.Text), 0, 0, 1)
+            RotateXYZ(Val(TextBox_step_rotate.Text), 0, 0, 1)
         End If
         If RadioButton_obj.Checked Then
-            RotateXYZ(Val(TextBox_steep_rotate.Text), 0, 0, 2)
+            RotateXYZ(Val(TextBox_step_rotate.Text), 0, 0, 2)
         End If
         If RadioButton_fix.Checked Then
-            RotateXYZ(Val(TextBox_steep_rotate.Text), 0, 0, 3)
+            RotateXYZ(Val(TextBox_step_rotate.Text), 0, 0, 3)
         End If
 
     End Sub
@@ -491,16 +491,16 @@ Public Class MainWin
         ByVal sender As Object, _
         ByVal e As EventArgs) Handles Button_rot_moinsX.Click
         If RadioButton_ori.Checked Then
-            RotateXYZ(-Val(TextBox_steep_rotate.Text), 0, 0, 0)
+            RotateXYZ(-Val(TextBox_step_rotate.Text), 0, 0, 0)
         End If
         If RadioButton_select.Checked Then
-            RotateXYZ(-Val(TextBox_steep_rotate.Text), 0, 0, 1)
+            RotateXYZ(-Val(TextBox_step_rotate.Text), 0, 0, 1)
         End If
         If RadioButton_obj.Checked Then
-            RotateXYZ(-Val(TextBox_steep_rotate.Text), 0, 0, 2)
+            RotateXYZ(-Val(TextBox_step_rotate.Text), 0, 0, 2)
         End If
         If RadioButton_fix.Checked Then
-            RotateXYZ(-Val(TextBox_steep_rotate.Text), 0, 0, 3)
+            RotateXYZ(-Val(TextBox_step_rotate.Text), 0, 0, 3)
         End If
     End Sub
 
@@ -512,16 +512,16 @@ Public Class MainWin
             ' The Y "plus" button and the Y box pass the negated step, and the Y "moins" button
             ' passes it unchanged. X and Z pass the value as shown. Keep this pairing when editing
             ' any of the three.
-            RotateXYZ(0, -Val(TextBox_steep_rotate.Text), 0, 0)
+            RotateXYZ(0, -Val(TextBox_step_rotate.Text), 0, 0)
         End If
         If RadioButton_select.Checked Then
-            RotateXYZ(0, -Val(TextBox_steep_rotate.Text), 0, 1)
+            RotateXYZ(0, -Val(TextBox_step_rotate.Text), 0, 1)
         End If
         If RadioButton_obj.Checked Then
-            RotateXYZ(0, -Val(TextBox_steep_rotate.Text), 0, 2)
+            RotateXYZ(0, -Val(TextBox_step_rotate.Text), 0, 2)
         End If
         If RadioButton_fix.Checked Then
-            RotateXYZ(0, -Val(TextBox_steep_rotate.Text), 0, 3)
+            RotateXYZ(0, -Val(TextBox_step_rotate.Text), 0, 3)
         End If
     End Sub
 
@@ -530,16 +530,16 @@ Public Class MainWin
         ByVal e As EventArgs) Handles Button_rot_moinsY.Click
 
         If RadioButton_ori.Checked Then
-            RotateXYZ(0, Val(TextBox_steep_rotate.Text), 0, 0)
+            RotateXYZ(0, Val(TextBox_step_rotate.Text), 0, 0)
         End If
         If RadioButton_select.Checked Then
-            RotateXYZ(0, Val(TextBox_steep_rotate.Text), 0, 1)
+            RotateXYZ(0, Val(TextBox_step_rotate.Text), 0, 1)
         End If
         If RadioButton_obj.Checked Then
-            RotateXYZ(0, Val(TextBox_steep_rotate.Text), 0, 2)
+            RotateXYZ(0, Val(TextBox_step_rotate.Text), 0, 2)
         End If
         If RadioButton_fix.Checked Then
-            RotateXYZ(0, Val(TextBox_steep_rotate.Text), 0, 3)
+            RotateXYZ(0, Val(TextBox_step_rotate.Text), 0, 3)
         End If
     End Sub
 
@@ -548,16 +548,16 @@ Public Class MainWin
         ByVal e As EventArgs) Handles Button_rot_plusZ.Click
 
         If RadioButton_ori.Checked Then
-            RotateXYZ(0, 0, Val(TextBox_steep_rotate.Text), 0)
+            RotateXYZ(0, 0, Val(TextBox_step_rotate.Text), 0)
         End If
         If RadioButton_select.Checked Then
-            RotateXYZ(0, 0, Val(TextBox_steep_rotate.Text), 1)
+            RotateXYZ(0, 0, Val(TextBox_step_rotate.Text), 1)
         End If
         If RadioButton_obj.Checked Then
-            RotateXYZ(0, 0, Val(TextBox_steep_rotate.Text), 2)
+            RotateXYZ(0, 0, Val(TextBox_step_rotate.Text), 2)
         End If
         If RadioButton_fix.Checked Then
-            RotateXYZ(0, 0, Val(TextBox_steep_rotate.Text), 3)
+            RotateXYZ(0, 0, Val(TextBox_step_rotate.Text), 3)
         End If
     End Sub
 
@@ -566,16 +566,16 @@ Public Class MainWin
         ByVal e As EventArgs) Handles Button_rot_moinsZ.Click
 
         If RadioButton_ori.Checked Then
-            RotateXYZ(0, 0, -Val(TextBox_steep_rotate.Text), 0)
+            RotateXYZ(0, 0, -Val(TextBox_step_rotate.Text), 0)
         End If
         If RadioButton_select.Checked Then
-            RotateXYZ(0, 0, -Val(TextBox_steep_rotate.Text), 1)
+            RotateXYZ(0, 0, -Val(TextBox_step_rotate.Text), 1)
         End If
         If RadioButton_obj.Checked Then
-            RotateXYZ(0, 0, -Val(TextBox_steep_rotate.Text), 2)
+            RotateXYZ(0, 0, -Val(TextBox_step_rotate.Text), 2)
         End If
         If RadioButton_fix.Checked Then
-            RotateXYZ(0, 0, -Val(TextBox_steep_rotate.Text), 3)
+            RotateXYZ(0, 0, -Val(TextBox_step_rotate.Text), 3)
         End If
     End Sub
 
@@ -585,9 +585,9 @@ Public Class MainWin
 
         ' The integer is converted to text implicitly. The preset is saved at once so it survives
         ' a restart.
-        TextBox_steep_rotate.Text = 1
+        TextBox_step_rotate.Text = 1
         If MyPlugin.WinOS Then
-            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_steep_rotate.Text))
+            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_step_rotate.Text))
         End If
     End Sub
 
@@ -595,9 +595,9 @@ Public Class MainWin
         ByVal sender As Object, _
         ByVal e As EventArgs) Handles Button_5.Click
 
-        TextBox_steep_rotate.Text = 5
+        TextBox_step_rotate.Text = 5
         If MyPlugin.WinOS Then
-            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_steep_rotate.Text))
+            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_step_rotate.Text))
         End If
     End Sub
 
@@ -605,9 +605,9 @@ Public Class MainWin
         ByVal sender As Object, _
         ByVal e As EventArgs) Handles Button_15.Click
 
-        TextBox_steep_rotate.Text = 15
+        TextBox_step_rotate.Text = 15
         If MyPlugin.WinOS Then
-            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_steep_rotate.Text))
+            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_step_rotate.Text))
         End If
     End Sub
 
@@ -615,9 +615,9 @@ Public Class MainWin
         ByVal sender As Object, _
         ByVal e As EventArgs) Handles Button_45.Click
 
-        TextBox_steep_rotate.Text = 45
+        TextBox_step_rotate.Text = 45
         If MyPlugin.WinOS Then
-            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_steep_rotate.Text))
+            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_step_rotate.Text))
         End If
     End Sub
 
@@ -625,9 +625,9 @@ Public Class MainWin
         ByVal sender As Object, _
         ByVal e As EventArgs) Handles Button_90.Click
 
-        TextBox_steep_rotate.Text = 90
+        TextBox_step_rotate.Text = 90
         If MyPlugin.WinOS Then
-            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_steep_rotate.Text))
+            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_step_rotate.Text))
         End If
     End Sub
 
@@ -635,9 +635,9 @@ Public Class MainWin
         ByVal sender As Object, _
         ByVal e As EventArgs) Handles Button_180.Click
 
-        TextBox_steep_rotate.Text = 180
+        TextBox_step_rotate.Text = 180
         If MyPlugin.WinOS Then
-            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_steep_rotate.Text))
+            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_step_rotate.Text))
         End If
     End Sub
 
@@ -703,18 +703,18 @@ Public Class MainWin
 
     ' boites de saisie
 
-    Private Sub TextBox_steep_rotate_KeyPress( _
+    Private Sub TextBox_step_rotate_KeyPress( _
         ByVal sender As Object, _
         ByVal e As KeyPressEventArgs) _
-        Handles TextBox_steep_rotate.KeyPress
-        NumFilter(e, TextBox_steep_rotate.Text, False, sender)
+        Handles TextBox_step_rotate.KeyPress
+        NumFilter(e, TextBox_step_rotate.Text, False, sender)
     End Sub
 
-    Private Sub TextBox_steep_rotate_Validated( _
+    Private Sub TextBox_step_rotate_Validated( _
          ByVal sender As Object, _
-         ByVal e As EventArgs) Handles TextBox_steep_rotate.Validated
+         ByVal e As EventArgs) Handles TextBox_step_rotate.Validated
         If MyPlugin.WinOS Then
-            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_steep_rotate.Text))
+            SaveSetting("CBplug_NumMove", "Datas", "step_rotate", Val(TextBox_step_rotate.Text))
         End If
     End Sub
 

@@ -199,7 +199,7 @@ Public Class JobTests
     <Fact>
     Public Sub StepRotate_TurnsAboutTheOriginAndNegatesY()
         Selected(rect)
-        SetText("TextBox_steep_rotate", "90")
+        SetText("TextBox_step_rotate", "90")
         Click("Button_rot_plusZ")
         Assert.Equal({-20.0, 10, 0, -10, 30, 0}, Box(rect))
         Click("Button_rot_moinsZ", "Button_rot_plusY")
@@ -255,7 +255,7 @@ Public Class JobTests
     Public Sub RotateStepPresets_SetTheRotateStep()
         For Each preset In {"1", "5", "15", "45", "90", "180"}
             Click("Button_" & preset)
-            Assert.Equal(preset, Ctl(Of TextBox)("TextBox_steep_rotate").Text)
+            Assert.Equal(preset, Ctl(Of TextBox)("TextBox_step_rotate").Text)
         Next
     End Sub
 
@@ -285,11 +285,11 @@ Public Class JobTests
     <Fact>
     Public Sub KeyFilter_StepBoxesRefuseMinusAndEscapeFromAnyMinusBoxClearsTheMoveBoxes()
         SetText("TextBox_step", "")
-        SetText("TextBox_steep_rotate", "")
+        SetText("TextBox_step_rotate", "")
         Assert.False(Press("TextBox_step", "-"c))
-        Assert.False(Press("TextBox_steep_rotate", "-"c))
+        Assert.False(Press("TextBox_step_rotate", "-"c))
         SetText("TextBox_X", "3")
-        Press("TextBox_steep_rotate", ChrW(27))
+        Press("TextBox_step_rotate", ChrW(27))
         Assert.Equal("3", Ctl(Of TextBox)("TextBox_X").Text)
         Press("TextBox_Zrot", ChrW(27))
         Assert.Equal("", Ctl(Of TextBox)("TextBox_X").Text)
@@ -338,7 +338,7 @@ Public Class JobTests
         Radio("RadioButton_fix")
         Click("Button_Hide")
         win = Open()
-        Assert.Equal({"1", "5"}, {Ctl(Of TextBox)("TextBox_step").Text, Ctl(Of TextBox)("TextBox_steep_rotate").Text})
+        Assert.Equal({"1", "5"}, {Ctl(Of TextBox)("TextBox_step").Text, Ctl(Of TextBox)("TextBox_step_rotate").Text})
         Assert.True(Ctl(Of RadioButton)("RadioButton_ori").Checked)
     End Sub
 
