@@ -118,13 +118,12 @@ Public Class MainWin
             ' case-sensitive, so both refer to the same key. The step values and the rotate mode
             ' are saved when they change, so only the position, the centres and the tab are saved
             ' here.
-            SaveSetting("CBplug_NumMove", "Datas", "WinXPos", Val(Me.Location.X))
-            SaveSetting("CBplug_NumMove", "Datas", "WinYPos", Val(Me.Location.Y))
+            SaveSetting("CBplug_NumMove", "Datas", "WinXPos", Me.Location.X)
+            SaveSetting("CBplug_NumMove", "Datas", "WinYPos", Me.Location.Y)
             SaveSetting("CBplug_NumMove", "Datas", "center_x", Me.TextBox_x_center.Text)
             SaveSetting("CBplug_NumMove", "Datas", "center_y", Me.TextBox_y_center.Text)
             SaveSetting("CBplug_NumMove", "Datas", "center_z", Me.TextBox_z_center.Text)
-            Dim a As Integer = TabControl1.SelectedIndex
-            SaveSetting("CBplug_NumMove", "Datas", "current_tab", a)
+            SaveSetting("CBplug_NumMove", "Datas", "current_tab", TabControl1.SelectedIndex)
         End If
         ' On Windows the form is hidden and reused. Elsewhere it is closed.
         If MyPlugin.WinOS Then
@@ -248,9 +247,7 @@ Public Class MainWin
         ' For example, centre X 12 and typed 50 gives a shift of 38. Any non-empty text counts,
         ' and "0" or a lone "-" move the centre to 0. In relative mode a zero value is skipped.
         If CheckBox_absolute.Checked And TextBox_X.Text <> "" Then
-            Dim SelectCenter = New Point3F
-
-            SelectCenter = GetSelectionCenter()
+            Dim SelectCenter = GetSelectionCenter()
 
 
             MoveXYZ(Val(TextBox_X.Text) - SelectCenter.X, 0, 0)
@@ -277,9 +274,7 @@ Public Class MainWin
         ByVal e As EventArgs) Handles TextBox_Y.Validated
 
         If CheckBox_absolute.Checked And TextBox_Y.Text <> "" Then
-            Dim SelectCenter = New Point3F
-
-            SelectCenter = GetSelectionCenter()
+            Dim SelectCenter = GetSelectionCenter()
 
 
             MoveXYZ(0, Val(TextBox_Y.Text) - SelectCenter.Y, 0)
@@ -304,9 +299,7 @@ Public Class MainWin
         ByVal e As EventArgs) Handles TextBox_Z.Validated
 
         If CheckBox_absolute.Checked And TextBox_Z.Text <> "" Then
-            Dim SelectCenter = New Point3F
-
-            SelectCenter = GetSelectionCenter()
+            Dim SelectCenter = GetSelectionCenter()
 
 
             MoveXYZ(0, 0, Val(TextBox_Z.Text) - SelectCenter.Z)
@@ -392,11 +385,9 @@ Public Class MainWin
                 view.Select(Entities)
             End If
 
-            Dim Center As Point3F
-            Center = New Point3F
             ' This runs after cloning, so in copy mode the centre is taken from the clones, which
             ' have the same geometry. Modes 2 and 3 overwrite it for each entity.
-            Center = GetSelectionCenter()
+            Dim Center As Point3F = GetSelectionCenter()
             If mode = 1 Then
                 CamBam.ThisApplication.AddLogMessage(4, "Selection - X Center: " & Center.X & "  Y Center: " & Center.Y & "  Z Center: " & Center.Z)
             End If
@@ -845,14 +836,10 @@ Public Class MainWin
         ' centroid. The first entity seeds the minimum and maximum, and later entities widen them.
         ' For example, X extents 0..10 and 20..30 give a centre X of 15.
         Dim SelectCenter = New Point3F
-        Dim max As New Point3F
-        Dim min As New Point3F
-        max = New Point3F
-        min = New Point3F
+        Dim max = Point3F.Undefined
+        Dim min = Point3F.Undefined
         Dim maxc = Point3F.Undefined
         Dim minc = Point3F.Undefined
-        max = Point3F.Undefined
-        min = Point3F.Undefined
         For Each e As Entity In view.SelectedEntities
             e.GetExtrema(min, max, True)
             If maxc.IsUndefined Then
@@ -880,11 +867,9 @@ Public Class MainWin
 
     ' ----------------- obj rotation center
     Private Function GetPolyrectCenter(ByVal e As Entity) As Point3F
-        Dim PolyRectCenter = New Point3F
         Dim polyrect As PolyRectangle = CType(e, PolyRectangle)
         Dim polyrectToPolyline() As CamBam.CAD.Polyline = polyrect.ConvertToPolylines(True)
-        PolyRectCenter = polyrectToPolyline(0).GetCentroid()
-        Return PolyRectCenter
+        Return polyrectToPolyline(0).GetCentroid()
     End Function
 
 
