@@ -65,16 +65,16 @@ Public Class MainWin
             ' conversion from numeric string to number; in get setting commande v2.0 :
             ' instr(gestsetting("cbplug_numMove","Datas","winxpos","100")," ")
             ' so Val() function is insert for v2.0 to v2.1
-            Dim a1 As Integer = Val(GetSetting("CBplug_NumMove", "datas", "WinXPos", "100"))
+            Dim winXPos As Integer = Val(GetSetting("CBplug_NumMove", "datas", "WinXPos", "100"))
             ' Val keeps only the leading number of the stored string and yields 0 for text with no
             ' number. For example, "100 " gives 100.
-            Dim a2 As Integer = Val(GetSetting("CBplug_NumMove", "datas", "WinYPos", "50"))
-            Me.Location = New Point(a1, a2)
+            Dim winYPos As Integer = Val(GetSetting("CBplug_NumMove", "datas", "WinYPos", "50"))
+            Me.Location = New Point(winXPos, winYPos)
 
-            Dim p As Integer = Val(GetSetting("CBplug_NumMove", "datas", "current_tab", "0"))
+            Dim currentTab As Integer = Val(GetSetting("CBplug_NumMove", "datas", "current_tab", "0"))
             ' Only 0 and 1 are valid indexes, because there are two tabs.
-            Me.TabControl1.SelectTab(p)
-            Dim rm As Integer = Val(GetSetting("CBplug_NumMove", "datas", "rotate_mode", "0"))
+            Me.TabControl1.SelectTab(currentTab)
+            Dim rotateMode As Integer = Val(GetSetting("CBplug_NumMove", "datas", "rotate_mode", "0"))
 
             ' All four radios are cleared first. A stored rotate_mode outside 0 to 3 then leaves
             ' none checked, and every rotate button and rotate box does nothing until a mode is
@@ -84,7 +84,7 @@ Public Class MainWin
             Me.RadioButton_fix.Checked = False
             Me.RadioButton_ori.Checked = False
 
-            Select Case rm
+            Select Case rotateMode
                 Case 0
                     Me.RadioButton_ori.Checked = True
                 Case 1
@@ -889,11 +889,11 @@ Public Class MainWin
         ByVal sender As Object, _
         ByVal e As EventArgs) Handles Button_align.Click
 
-        Dim c As AlignUI = New AlignUI()
+        Dim alignDialog As AlignUI = New AlignUI()
         ' The align dialog is made owned by the main window before it is shown modally, and disposed once closed.
-        CamBam.ThisApplication.TopWindow.AddOwnedForm(c)
-        c.ShowDialog()
-        c.Dispose()
+        CamBam.ThisApplication.TopWindow.AddOwnedForm(alignDialog)
+        alignDialog.ShowDialog()
+        alignDialog.Dispose()
     End Sub
 
     Private Sub Button_scale_Click( _
